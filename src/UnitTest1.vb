@@ -218,7 +218,7 @@ Imports BrokenClass.Library
         '#Arrange
 
         '#Act
-        BrokenClass.Add(1001, 0)
+        BrokenClass.Add(0, 1001)
 
         '#Assert
     End Sub
@@ -397,7 +397,7 @@ Imports BrokenClass.Library
         '#Arrange
 
         '#Act
-        BrokenClass.Subtract(1001, 0)
+        BrokenClass.Subtract(0, 1001)
 
         '#Assert
     End Sub
@@ -582,7 +582,7 @@ Imports BrokenClass.Library
         '#Arrange
 
         '#Act
-        BrokenClass.Multiply(1001, 0)
+        BrokenClass.Multiply(0, 1001)
 
         '#Assert
     End Sub

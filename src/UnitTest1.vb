@@ -7,7 +7,6 @@ Imports BrokenClass.Library
 ''' expected exceptions.
 ''' </summary>
 <TestClass()> Public Class UnitTest1
-    Inherits Object
 
     ''' <summary>
     ''' MSTest assigns the TestContext property before each test runs; this field only holds that

@@ -177,7 +177,7 @@ Imports BrokenClass.Library
     ''' </summary>
     <TestMethod()> _
     <ExpectedException(GetType(ArgumentOutOfRangeException))> _
-    Public Sub Test_Add_MinimumSecondValueIZero()
+    Public Sub Test_Add_MinimumSecondValueIsZero()
         '#Arrange
 
         '#Act
@@ -353,7 +353,7 @@ Imports BrokenClass.Library
 
     <TestMethod()> _
     <ExpectedException(GetType(ArgumentOutOfRangeException))> _
-    Public Sub Test_Subtract_MinimumSecondValueIZero()
+    Public Sub Test_Subtract_MinimumSecondValueIsZero()
         '#Arrange
 
         '#Act
@@ -541,7 +541,7 @@ Imports BrokenClass.Library
 
     <TestMethod()> _
     <ExpectedException(GetType(ArgumentOutOfRangeException))> _
-    Public Sub Test_Multiply_MinimumSecondValueIZero()
+    Public Sub Test_Multiply_MinimumSecondValueIsZero()
         '#Arrange
 
         '#Act

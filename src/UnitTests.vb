@@ -52,7 +52,7 @@ Imports Microsoft.VisualStudio.TestTools.UnitTesting
   BrokenClass.Add(1001, 0)
  End Sub
 
- <TestMethod(), ExpectedException(GetType(ArgumentOutOfRangeException))> Public Sub Test_Add_MinimumSecondValueIZero()
+ <TestMethod(), ExpectedException(GetType(ArgumentOutOfRangeException))> Public Sub Test_Add_MinimumSecondValueIsZero()
 
   BrokenClass.Add(0, -1)
  End Sub
@@ -97,7 +97,7 @@ Imports Microsoft.VisualStudio.TestTools.UnitTesting
   BrokenClass.Subtract(1001, 0)
  End Sub
 
- <TestMethod(), ExpectedException(GetType(ArgumentOutOfRangeException))> Public Sub Test_Subtract_MinimumSecondValueIZero()
+ <TestMethod(), ExpectedException(GetType(ArgumentOutOfRangeException))> Public Sub Test_Subtract_MinimumSecondValueIsZero()
 
   BrokenClass.Subtract(0, -1)
  End Sub
@@ -145,7 +145,7 @@ Imports Microsoft.VisualStudio.TestTools.UnitTesting
   BrokenClass.Multiply(1001, 0)
  End Sub
 
- <TestMethod(), ExpectedException(GetType(ArgumentOutOfRangeException))> Public Sub Test_Multiply_MinimumSecondValueIZero()
+ <TestMethod(), ExpectedException(GetType(ArgumentOutOfRangeException))> Public Sub Test_Multiply_MinimumSecondValueIsZero()
 
   BrokenClass.Multiply(0, -1)
  End Sub

@@ -26,7 +26,7 @@ Public Class BrokenClass
     Public Shared Function Multiply(ByVal firstValue As Integer, ByVal secondValue As Integer) As Double
         CheckRange(firstValue, NameOf(firstValue))
         CheckRange(secondValue, NameOf(secondValue))
-        Return CDbl(firstValue) * secondValue
+        Return firstValue * secondValue
     End Function
 
     ''' <summary>
